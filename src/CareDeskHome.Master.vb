@@ -62,6 +62,7 @@ Public Class CareDesk_CareDeskHome
             LoadHospital()
             FillHospitalInfo()
             LoadLeftReportMenu()
+            LoadMenu()
         End If
 
         If objCoreHsp.CentralHospital Then
@@ -170,7 +171,7 @@ Public Class CareDesk_CareDeskHome
         objMenuBLL = New Cylaza.Mediware.CAS.Domain.MenuBLL
         dt = objMenuBLL.GetModuleName("CR")
 
-        If dt.Rows.Count > 1 Then
+        If dt.Rows.Count > 0 Then
             If Not IsDBNull(dt.Rows(0)("MODL_NAME")) Then
                 lblModuleTitle.InnerText = dt.Rows(0)("MODL_NAME")
             End If
@@ -383,7 +384,7 @@ Public Class CareDesk_CareDeskHome
 
     Private Sub RunScript(ByVal Script As String, Optional ByVal addScriptTag As Boolean = False)
         If addScriptTag Then Script = "$(document).ready(function() {   " & Script & "});"
-        System.Web.UI.ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), Script, True)
+        System.Web.UI.ScriptManager.RegisterClientScriptBlock(Me.Page, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), Script, True)
     End Sub
 
     Protected Sub btnChangeDoctor_ServerClick(sender As Object, e As EventArgs) Handles btnChangeDoctor.ServerClick

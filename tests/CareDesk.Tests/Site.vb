@@ -32,6 +32,20 @@ Public Class Site
         Return Post("Login.aspx", GetText("Login.aspx"), "txtUserCode", userCode, "txtPassword", password, "btnLogin", "Login")
     End Function
 
+    ' The change-doctor postback of the master's update panel, for the doctor with this code.
+    Public Function ChangeDoctor(ByVal page As String, ByVal doctorCode As String) As String
+        _client.DefaultRequestHeaders.Add("X-MicrosoftAjax", "Delta=true")
+        Return Post("CareDesk/Default.aspx", page, "ctl00$ScriptManager_Master1", "ctl00$Updatepanel_Master1|ctl00$btnChangeDoctor",
+            "__EVENTTARGET", "ctl00$btnChangeDoctor", "ctl00$hdnDocCode", doctorCode, "__ASYNCPOST", "true")
+    End Function
+
+    ' Runs a statement on the site's database (the PG* variables that scripts/site.sh sets).
+    Public Shared Sub Sql(ByVal statement As String)
+        Dim psql As Process = Process.Start("psql", {"-v", "ON_ERROR_STOP=1", "-c", statement})
+        psql.WaitForExit()
+        If psql.ExitCode <> 0 Then Throw New Exception("psql failed: " & statement)
+    End Sub
+
     ' The text of the element with this id.
     Public Shared Function Text(ByVal page As String, ByVal id As String) As String
         Return Regex.Match(page, "id=""" & id & """[^>]*>([^<]*)<").Groups(1).Value.Trim
