@@ -46,7 +46,7 @@ http {
     }
 }
 CONF
-MONO_IOMAP=all fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN/mono.log" 2>&1 &
+fastcgi-mono-server4 /applications=/:"$ROOT/src" /socket=tcp:127.0.0.1:$FCGI_PORT > "$RUN/mono.log" 2>&1 &
 nginx -c "$RUN/nginx.conf" -g 'daemon off;' &
 for _ in $(seq 120); do
     curl -sf -o /dev/null "http://127.0.0.1:$WEB_PORT/Login.aspx" && break

@@ -7,7 +7,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         End Function
 
         ' The menus the user has rights to in the hospital, by group, then menu; menuArea "MM" keeps
-        ' the left main menu's. An argument given as "" filters nothing.
+        ' the left main menu's. An argument given as "" filters nothing; the user code alone names the user.
         Public Function GetUserMenuData(ByVal hoCode As Object, ByVal userCode As Object, ByVal userName As Object, ByVal moduleCode As String, ByVal menuType As String, ByVal menuArea As String) As DataTable
             Return DataAccess.GetTable("SELECT g.group_id AS ""MenuGroupId"", g.group_name AS ""MenuGroup"", m.menu_id AS ""MenuId"", m.menu_name AS ""MenuName"", m.menu_url AS ""MenuUrl""," &
                 " m.report_code AS ""ReportCode"", g.modl_code AS ""Module"", m.tool_button AS ""WMC_TOOLBUTTON""" &

@@ -29,7 +29,7 @@ Module Program
                 Console.Error.WriteLine("slice at " & offsets(i) & " holds " & text.Length & " bytes, more than " & size)
                 Return 1
             End If
-            ' Spaces after the first line break, where markup and script ignore them.
+            ' Spaces after the first line break (at the start where there is none), where markup and script ignore them.
             text = text.Insert(text.IndexOf(vbLf) + 1, New String(" "c, size - text.Length))
             Dim bytes = Encoding.ASCII.GetBytes(text)
             data.Write(bytes, 0, bytes.Length)
