@@ -34,7 +34,6 @@ Public Class Site
 
     ' The change-doctor postback of the master's update panel, for the doctor with this code.
     Public Function ChangeDoctor(ByVal page As String, ByVal doctorCode As String) As String
-        _client.DefaultRequestHeaders.Add("X-MicrosoftAjax", "Delta=true")
         Return Post("CareDesk/Default.aspx", page, "ctl00$ScriptManager_Master1", "ctl00$Updatepanel_Master1|ctl00$btnChangeDoctor",
             "__EVENTTARGET", "ctl00$btnChangeDoctor", "ctl00$hdnDocCode", doctorCode, "__ASYNCPOST", "true")
     End Function
