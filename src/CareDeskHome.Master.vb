@@ -218,7 +218,7 @@ Public Class CareDesk_CareDeskHome
                 Else
                     classselected = ""
                 End If
-                listview &= "<li data-docode=" & drow("DO_CODE") & "><a href='#' " & classselected & " >Dr. " & StrConv(Trim(drow("DOC_NAME")), VbStrConv.ProperCase) & "</a></li>"
+                listview &= "<li data-docode='" & HttpUtility.HtmlEncode(drow("DO_CODE")) & "'><a href='#' " & classselected & " >Dr. " & HttpUtility.HtmlEncode(StrConv(Trim(drow("DOC_NAME")), VbStrConv.ProperCase)) & "</a></li>"
             Next
 
             listview &= "</ul>"
@@ -342,7 +342,7 @@ Public Class CareDesk_CareDeskHome
 
                 url = url & "&Submenuid=" & dr("MenuGroupId")
                 url = url & "&Module=" & dr("Module")
-                url = url & "&DoCode=" & Session("Docode")
+                url = url & "&DoCode=" & HttpUtility.UrlEncode(CStr(Session("Docode")))
 
 
                 str.AppendLine("<div id='" & dr("MenuId") & "' data-url='" & url & "' class='SMenu " & IIf(url.ToLower.IndexOf("exturl") > 0, "ExtUrl", "") & "'>" & dr("MenuName") & "</div>")
@@ -362,6 +362,7 @@ Public Class CareDesk_CareDeskHome
 
             If lastid > 0 Then
                 str.AppendLine("</article>")
+                str.AppendLine("</div>")
             End If
 
             If dtUserMenu.Rows.Count > 0 Then

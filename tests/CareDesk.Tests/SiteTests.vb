@@ -84,18 +84,28 @@ Public Class SiteTests
         Dim site As New Site
         Dim page As String = site.Login("nurse", "nurse123")
         Assert.Equal("All", Site.Text(page, "lblDocName"))
-        Assert.Contains("<li data-docode=D1><a href='#'  >Dr. John Carter</a></li><li data-docode=D2><a href='#'  >Dr. Mary Watson</a></li>", page)
+        Assert.Contains("<li data-docode='D1'><a href='#'  >Dr. John Carter</a></li><li data-docode='D2'><a href='#'  >Dr. Mary Watson</a></li>", page)
 
         Dim delta As String = site.ChangeDoctor(page, "D2")
         Assert.Equal("Dr. Mary Watson", Site.Text(delta, "lblDocName"))
         Assert.Equal("MBBS", Site.Text(delta, "lblDocQualification"))
         Assert.Equal("9000000002", Site.Text(delta, "lblDocMobile"))
         Assert.Equal("General Medicine", Site.Text(delta, "lblDocSpeciality"))
-        Assert.Contains("<li data-docode=D2><a href='#'  class='Active'  >", delta)
+        Assert.Contains("<li data-docode='D2'><a href='#'  class='Active'  >", delta)
         Assert.Contains("$('#btnRefresh').click();", delta)
 
         delta = site.ChangeDoctor(site.GetText("CareDesk/Default.aspx"), "X9")
         Assert.Equal("All", Site.Text(delta, "lblDocName"))
+
+        ' A doctor whose code and name hold markup characters, marked by the nurse and her own doctor.
+        Site.Sql("INSERT INTO doctor VALUES ('D&4', 'asha rao <locum>', 'MBBS', '', 'S2'); INSERT INTO marked_doctor VALUES ('nurse', 'H1', 'O', 'D&4'); UPDATE users SET docode = 'D&4' WHERE user_code = 'nurse'")
+        Try
+            page = New Site().Login("nurse", "nurse123")
+        Finally
+            Site.Sql("UPDATE users SET docode = 'D1' WHERE user_code = 'nurse'; DELETE FROM marked_doctor WHERE docode = 'D&4'; DELETE FROM doctor WHERE docode = 'D&4'")
+        End Try
+        Assert.Contains("<li data-docode='D&amp;4'><a href='#'  >Dr. Asha Rao &lt;Locum&gt;</a></li>", page)
+        Assert.Contains("&Module=CR&DoCode=D%264'", page)
     End Sub
 
     <Fact>
