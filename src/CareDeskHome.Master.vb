@@ -82,8 +82,6 @@ Public Class CareDesk_CareDeskHome
         Dim objMultiHsp As New Cylaza.Mediware.CAS.Domain.MultiHospitalBLL
         Dim objMenuBLL As Cylaza.Mediware.CAS.Domain.MenuBLL
         Dim settingsdomain As Cylaza.Mediware.CAS.Domain.SettingsBLL
-        Dim specialitydomain As New Cylaza.Mediware.CAS.Domain.SpecialityBLL
-        Dim specialityCore As New SpecialityDto
         Dim criteria As New Criteria
 
         objCore = objBLL.Retrieve(criteria)(0)

@@ -1,7 +1,0 @@
-Namespace Cylaza.Mediware.CAS.Core
-
-    ' A doctors' speciality.
-    Public Class SpecialityDto
-    End Class
-
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Cylaza.Mediware.CAS.Domain
-
-    ' The doctors' specialities.
-    Public Class SpecialityBLL
-    End Class
-
-End Namespace
