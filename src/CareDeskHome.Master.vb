@@ -48,7 +48,7 @@ Public Class CareDesk_CareDeskHome
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
-        Dim objCoreHsp As New HospitalSettingsDto
+        Dim objCoreHsp As HospitalSettingsDto
         Dim iclass As New GenFunction
 
         objCoreHsp = objBLL.GetHospitalSettings()
@@ -73,12 +73,12 @@ Public Class CareDesk_CareDeskHome
     Private Sub FillHospitalInfo()
 
         Dim objDocBLL As New Cylaza.Mediware.CAS.Domain.DoctorBLL
-        Dim objDocCore As New DoctorDto
+        Dim objDocCore As DoctorDto
         Dim dt As DataTable
 
 
         Dim objBLL As New Cylaza.Mediware.CAS.Domain.HospitalBLL
-        Dim objCore As New HospitalDto
+        Dim objCore As HospitalDto
         Dim objMultiHsp As New Cylaza.Mediware.CAS.Domain.MultiHospitalBLL
         Dim objMenuBLL As Cylaza.Mediware.CAS.Domain.MenuBLL
         Dim settingsdomain As Cylaza.Mediware.CAS.Domain.SettingsBLL
@@ -160,8 +160,7 @@ Public Class CareDesk_CareDeskHome
                         End If
                     End If
 
-                    Dim c2() As Char = {","c}
-                    lblHospitalAddress.InnerText = In_WholeAddress.Trim.TrimEnd(c2)
+                    lblHospitalAddress.InnerText = In_WholeAddress.Trim.TrimEnd(","c)
                 End If
             End If
         End If
@@ -231,7 +230,7 @@ Public Class CareDesk_CareDeskHome
     Private Sub LoadMenu()
 
         Dim objMenuBLL As New Cylaza.Mediware.CAS.Domain.MenuBLL
-        Dim dtUserMenu As New DataTable
+        Dim dtUserMenu As DataTable
 
         Dim lastid As Integer
 
@@ -294,7 +293,7 @@ Public Class CareDesk_CareDeskHome
     Private Function LoadLeftReportMenu() As Boolean
 
         Dim objMenuBLL As New Cylaza.Mediware.CAS.Domain.MenuBLL
-        Dim dtUserMenu As New DataTable
+        Dim dtUserMenu As DataTable
 
         Dim lastid As Integer
 
@@ -323,8 +322,6 @@ Public Class CareDesk_CareDeskHome
                     str.AppendLine("<label class='GroupTitle' for='ac-" & dr("MenuGroupId") & "'>" & dr("MenuGroup") & "</label>")
                     str.AppendLine("<article class='ac-medium'>")
                 End If
-
-                url = dr("MenuUrl")
 
                 If dr("MenuUrl").ToString.IndexOf("?") > -1 Then
                     url = dr("MenuUrl") & "&"
@@ -398,7 +395,7 @@ Public Class CareDesk_CareDeskHome
     Private Sub LoadHospital()
 
         Dim hospdomain As New HospitalBLL
-        Dim dt As New DataTable
+        Dim dt As DataTable
         Dim Address As String = ""
 
         Try
