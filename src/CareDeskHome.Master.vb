@@ -49,12 +49,12 @@ Public Class CareDesk_CareDeskHome
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim objBLL As New Cylaza.Mediware.CAS.Domain.SettingsBLL
         Dim objCoreHsp As HospitalSettingsDto
-        Dim iclass As New GenFunction
+        Dim iClass As New GenFunction
 
         objCoreHsp = objBLL.GetHospitalSettings()
 
         If Not IsPostBack Then
-            iclass.CheckSession()
+            iClass.CheckSession()
             If hdnDocCode.Value.Trim.Length = 0 Then
                 Session("CareDeskDoctor") = "All"
                 hdnDocCode.Value = Session("CareDeskDoctor")
@@ -203,7 +203,7 @@ Public Class CareDesk_CareDeskHome
         Dim listview, classselected As String
         listview = "" : classselected = ""
 
-        dt = settingsdomain.GetMarkedDoctors(Session("UserCode"), Session("hoCode"), "O", "")
+        dt = settingsdomain.GetMarkedDoctors(Session("UserCode"), Session("HoCode"), "O", "")
 
         If dt.Rows.Count > 0 Then
             listview &= "<ul><span class='DocSelTitle'>Change Doctor</span> <img id='imgDocClose' src='../Img/whiteclose.png' title='Close' class='BoxClose'>"
@@ -300,7 +300,7 @@ Public Class CareDesk_CareDeskHome
         Dim str As New StringBuilder
         Dim url As String = ""
 
-        Dim aeroMenus As New List(Of ToolBarButton)
+        Dim toolButtons As New List(Of ToolBarButton)
         Try
             dtUserMenu = objMenuBLL.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "CR", "R", "MM")
 
@@ -343,12 +343,12 @@ Public Class CareDesk_CareDeskHome
                 str.AppendLine("<div id='" & dr("MenuId") & "' data-url='" & url & "' class='SMenu " & IIf(url.ToLower.IndexOf("exturl") > 0, "ExtUrl", "") & "'>" & dr("MenuName") & "</div>")
 
                 If dr("WMC_TOOLBUTTON") = "Y" Then
-                    Dim objtbSubMenus As New ToolBarButton
-                    objtbSubMenus.ButtonCaption = dr("MenuName")
-                    objtbSubMenus.ButtonUrl = url
-                    objtbSubMenus.ButtonId = dr("MenuId")
-                    objtbSubMenus.ButtonTooltip = dr("MenuName")
-                    aeroMenus.Add(objtbSubMenus)
+                    Dim objToolButton As New ToolBarButton
+                    objToolButton.ButtonCaption = dr("MenuName")
+                    objToolButton.ButtonUrl = url
+                    objToolButton.ButtonId = dr("MenuId")
+                    objToolButton.ButtonTooltip = dr("MenuName")
+                    toolButtons.Add(objToolButton)
 
                 End If
 
@@ -366,7 +366,7 @@ Public Class CareDesk_CareDeskHome
                 menuContainer.InnerHtml = "<div style='margin-top:10px;padding-left:10px;font-size:12px;'>There is no menu available for you. You have no rights !</div>"
 
             End If
-            ToolBar1.ToolButtonList = aeroMenus
+            ToolBar1.ToolButtonList = toolButtons
 
             Return True
 
